@@ -115,8 +115,8 @@ Public Class FormTests
             Assert.Empty(Frames(Sub() form.cboFilterBankSelect.SelectedIndex = 1))
             Click(form.btnInitialize)
             For index As Integer = 0 To 4
-                Dim bank As Byte = CByte(1 << index)
-                Assert.Equal({I2C(32, 0, bank), I2C(33, 0, bank)}, Frames(Sub() form.cboFilterBankSelect.SelectedIndex = index))
+                Dim bank As Byte = CByte(1 << index), selected As Integer = index
+                Assert.Equal({I2C(32, 0, bank), I2C(33, 0, bank)}, Frames(Sub() form.cboFilterBankSelect.SelectedIndex = selected))
             Next
         End Using
     End Sub
@@ -127,8 +127,9 @@ Public Class FormTests
             Assert.Empty(Frames(Sub() form.cboModeSelect.SelectedIndex = 1))
             Click(form.btnInitialize)
             For Each mode As Byte In {1, 0}
+                Dim selected As Byte = mode
                 Assert.Equal({I2C(112, 0, 5), I2C(36, 0, mode), I2C(113, 0, 5), I2C(37, 0, mode)}, _
-                             Frames(Sub() form.cboModeSelect.SelectedIndex = mode))
+                             Frames(Sub() form.cboModeSelect.SelectedIndex = selected))
             Next
         End Using
     End Sub
