@@ -1,25 +1,13 @@
-' Stand-in for the outside control dragonGB: a button painted with a gradient, its text and image
-' at their alignments. A mouse click raises Click, as on any control.
+' Stand-in for the outside control dragonGB: a button painted like dragonGL, a gradient with its
+' text and image at their alignments. A mouse click raises Click, as on any control.
 Namespace dragonGB
 
     Public Class dragonGB
-        Inherits Control
+        Inherits dragonGL.dragonGL
 
         Public Enum States
             Normal = 0
         End Enum
-
-        Private m_Font As Font = Control.DefaultFont
-        Private m_Color1 As Color = Color.White
-        Private m_Color2 As Color = Color.LightGray
-        Private m_Image As Image
-        Private m_ImageAlignment As ContentAlignment = ContentAlignment.MiddleCenter
-        Private m_Text As String = String.Empty
-        Private m_TextAlignment As ContentAlignment = ContentAlignment.MiddleCenter
-
-        Public Sub New()
-            SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
-        End Sub
 
         Public Property ButtonState() As States
 
@@ -27,31 +15,28 @@ Namespace dragonGB
 
         Public Property ButtonFont() As Font
             Get
-                Return m_Font
+                Return LabelFont
             End Get
             Set(ByVal value As Font)
-                m_Font = value
-                Invalidate()
+                LabelFont = value
             End Set
         End Property
 
         Public Property ButtonGradientColor1() As Color
             Get
-                Return m_Color1
+                Return LabelGradientColor1
             End Get
             Set(ByVal value As Color)
-                m_Color1 = value
-                Invalidate()
+                LabelGradientColor1 = value
             End Set
         End Property
 
         Public Property ButtonGradientColor2() As Color
             Get
-                Return m_Color2
+                Return LabelGradientColor2
             End Get
             Set(ByVal value As Color)
-                m_Color2 = value
-                Invalidate()
+                LabelGradientColor2 = value
             End Set
         End Property
 
@@ -77,27 +62,21 @@ Namespace dragonGB
 
         Public Property ButtonText() As String
             Get
-                Return m_Text
+                Return LabelText
             End Get
             Set(ByVal value As String)
-                m_Text = value
-                Invalidate()
+                LabelText = value
             End Set
         End Property
 
         Public Property ButtonTextAlignment() As ContentAlignment
             Get
-                Return m_TextAlignment
+                Return LabelTextAlignment
             End Get
             Set(ByVal value As ContentAlignment)
-                m_TextAlignment = value
-                Invalidate()
+                LabelTextAlignment = value
             End Set
         End Property
-
-        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            dragonGL.GradientPainter.Paint(e.Graphics, ClientRectangle, m_Color1, m_Color2, m_Text, m_Font, m_TextAlignment, If(Enabled, ForeColor, SystemColors.GrayText), m_Image, m_ImageAlignment)
-        End Sub
 
     End Class
 

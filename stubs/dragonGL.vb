@@ -1,5 +1,5 @@
-' Stand-in for the outside control dragonGL: a label painted with a gradient, its text
-' at its alignment. GradientPainter also paints dragonGB.
+' Stand-in for the outside control dragonGL: a label painted with a gradient, its text at its
+' alignment. dragonGB builds on it.
 Imports System.Drawing.Drawing2D
 
 Namespace dragonGL
@@ -67,39 +67,33 @@ Namespace dragonGL
             End Set
         End Property
 
+        ''' <summary>Set by dragonGB, which paints an image too.</summary>
+        Protected m_Image As Image
+        Protected m_ImageAlignment As ContentAlignment = ContentAlignment.MiddleCenter
+
+        ''' <summary>
+        ''' A gradient from color 1 to color 2, then the image and the text at their alignments.
+        ''' </summary>
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            GradientPainter.Paint(e.Graphics, ClientRectangle, m_Color1, m_Color2, m_Text, m_Font, m_TextAlignment, ForeColor, Nothing, ContentAlignment.MiddleCenter)
+            Dim rect As Rectangle = ClientRectangle
+            If rect.Width <= 0 OrElse rect.Height <= 0 Then Exit Sub
+            Using brush As New LinearGradientBrush(rect, m_Color1, m_Color2, LinearGradientMode.Vertical)
+                e.Graphics.FillRectangle(brush, rect)
+            End Using
+            ' ContentAlignment is one bit: its column is the bit number Mod 4, its row the bit number \ 4.
+            If m_Image IsNot Nothing Then
+                Dim bit As Integer = CInt(Math.Log(m_ImageAlignment, 2))
+                e.Graphics.DrawImage(m_Image, (rect.Width - m_Image.Width) * (bit Mod 4) \ 2, (rect.Height - m_Image.Height) * (bit \ 4) \ 2)
+            End If
+            Using format As New StringFormat, textBrush As New SolidBrush(If(Enabled, ForeColor, SystemColors.GrayText))
+                Dim bit As Integer = CInt(Math.Log(m_TextAlignment, 2))
+                format.Alignment = CType(bit Mod 4, StringAlignment)
+                format.LineAlignment = CType(bit \ 4, StringAlignment)
+                e.Graphics.DrawString(m_Text, m_Font, textBrush, rect, format)
+            End Using
+            e.Graphics.DrawRectangle(Pens.Gray, 0, 0, rect.Width - 1, rect.Height - 1)
         End Sub
 
     End Class
-
-    Friend Module GradientPainter
-
-        ''' <summary>
-        ''' Fills the rectangle with a gradient from color1 to color2, then draws the image and the
-        ''' text at their alignments.
-        ''' </summary>
-        Public Sub Paint(ByVal g As Graphics, ByVal rect As Rectangle, ByVal color1 As Color, ByVal color2 As Color, _
-                         ByVal text As String, ByVal font As Font, ByVal textAlignment As ContentAlignment, ByVal foreColor As Color, _
-                         ByVal image As Image, ByVal imageAlignment As ContentAlignment)
-            If rect.Width <= 0 OrElse rect.Height <= 0 Then Exit Sub
-            Using brush As New LinearGradientBrush(rect, color1, color2, LinearGradientMode.Vertical)
-                g.FillRectangle(brush, rect)
-            End Using
-            ' ContentAlignment is one bit: its column is the bit number Mod 4, its row the bit number \ 4.
-            If image IsNot Nothing Then
-                Dim bit As Integer = CInt(Math.Log(imageAlignment, 2))
-                g.DrawImage(image, rect.X + (rect.Width - image.Width) * (bit Mod 4) \ 2, rect.Y + (rect.Height - image.Height) * (bit \ 4) \ 2)
-            End If
-            Using format As New StringFormat, textBrush As New SolidBrush(foreColor)
-                Dim bit As Integer = CInt(Math.Log(textAlignment, 2))
-                format.Alignment = CType(bit Mod 4, StringAlignment)
-                format.LineAlignment = CType(bit \ 4, StringAlignment)
-                g.DrawString(text, font, textBrush, rect, format)
-            End Using
-            g.DrawRectangle(Pens.Gray, rect.X, rect.Y, rect.Width - 1, rect.Height - 1)
-        End Sub
-
-    End Module
 
 End Namespace
