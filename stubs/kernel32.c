@@ -128,14 +128,14 @@ static char *find_key(const IniFile *f, long body, long last, const char *key, l
         char *eq = strchr(s, '=');
 
         if (eq) {
-            char *value = eq + 1;
-            char *k = line_at(&(IniFile){ .text = s, .len = eq - s }, 0, eq - s);
-            int match = strcasecmp(k, key) == 0;
+            char *value = eq + 1, *end = eq;
 
-            free(k);
+            while (end > s && isspace((unsigned char)end[-1]))
+                end--;
+            *end = 0;
             while (isspace((unsigned char)*value))
                 value++;
-            if (match) {
+            if (strcasecmp(s, key) == 0) {
                 memmove(s, value, strlen(value) + 1);
                 return s;
             }
@@ -173,6 +173,7 @@ unsigned GetPrivateProfileStringA(const char *app, const char *key, const char *
     IniFile f;
     long body, last, p, q;
     char *value = NULL;
+    const char *result;
     size_t n;
 
     if (size == 0)
@@ -181,10 +182,11 @@ unsigned GetPrivateProfileStringA(const char *app, const char *key, const char *
     if (find_section(&f, app, &body, &last))
         value = find_key(&f, body, last, key, &p, &q);
     free(f.text);
-    n = strlen(value ? value : def ? def : "");
+    result = value ? value : def ? def : "";
+    n = strlen(result);
     if (n > size - 1)
         n = size - 1;
-    memcpy(buf, value ? value : def ? def : "", n);
+    memcpy(buf, result, n);
     buf[n] = 0;
     free(value);
     return n;
@@ -200,11 +202,11 @@ int WritePrivateProfileStringA(const char *app, const char *key, const char *val
     if (!app || !key || !value)
         return 0;
     load(&f, name);
-    snprintf(line, sizeof line, "%s=%s\n", key, value);
     if (!find_section(&f, app, &body, &last)) {
         snprintf(line, sizeof line, "[%s]\n%s=%s\n", app, key, value);
         return save(&f, f.len, f.len, line_break(&f, f.len), line);
     }
+    snprintf(line, sizeof line, "%s=%s\n", key, value);
     old = find_key(&f, body, last, key, &p, &q);
     free(old);
     if (old)
