@@ -213,8 +213,10 @@ Public Class clsINIWrapper
         Key = strKey
 
         ' The flush after this call makes sure the change reaches the file before WriteString
-        ' returns.
-        WritePrivateProfileString(strSection, strKey, strValue, strFileName)
+        ' returns. A value that cannot be written, as to a read-only file, throws.
+        If WritePrivateProfileString(strSection, strKey, strValue, strFileName) = 0 Then
+            Throw New Exception("Cannot write to the file " & strFileName)
+        End If
 
         'Flush the file
         Flush(strFileName)

@@ -305,7 +305,7 @@ Public Class frmMain
                     Me.UpdateStatusListBox(0, "Connect")
                     ' Each step checks FT_Status and exits on failure with the caption still
                     ' Connect, so the next click starts again from open. A device opened by an
-                    ' earlier step is not closed here.
+                    ' earlier step is closed first.
                     If clsPA.FT_Status = FT_STATUS.FT_OK Then
                         Me.UpdateStatusListBox(1, "PASS")
                     Else
@@ -319,6 +319,7 @@ Public Class frmMain
                         Me.UpdateStatusListBox(1, "PASS")
                     Else
                         Me.UpdateStatusListBox(1, "FAIL")
+                        clsPA.Close_USB_Device()
                         Exit Sub
                     End If
                     '  FT STATE INPUT BUFFER EMPTY ENTRY CODE
@@ -328,6 +329,7 @@ Public Class frmMain
                         Me.UpdateStatusListBox(1, "PASS")
                     Else
                         Me.UpdateStatusListBox(1, "FAIL")
+                        clsPA.Close_USB_Device()
                         Exit Sub
                     End If
                     '  FT STATE OUTPUT BUFFER EMPTY ENTRY CODE
@@ -337,6 +339,7 @@ Public Class frmMain
                         Me.UpdateStatusListBox(1, "PASS")
                     Else
                         Me.UpdateStatusListBox(1, "FAIL")
+                        clsPA.Close_USB_Device()
                         Exit Sub
                     End If
                     ' FT STATE IDLE ENTRY CODE

@@ -9,6 +9,7 @@
 #include <stdlib.h>
 #include <string.h>
 #include <strings.h>
+#include <sys/stat.h>
 
 typedef struct {
     char path[4096];
@@ -39,10 +40,14 @@ static void load(IniFile *f, const char *name)
     f->text[f->len] = 0;
 }
 
-/* Writes the file with text[a, b) replaced by before, then insert. */
+/*
+ * Writes the file with text[a, b) replaced by before, then insert. A file without write bits is
+ * read-only, as on Windows, even for root; 0 when the file is not written.
+ */
 static int save(IniFile *f, long a, long b, const char *before, const char *insert)
 {
-    FILE *fp = fopen(f->path, "wb");
+    struct stat st;
+    FILE *fp = stat(f->path, &st) == 0 && !(st.st_mode & 0222) ? NULL : fopen(f->path, "wb");
 
     if (fp) {
         fwrite(f->text, 1, a, fp);

@@ -24,6 +24,10 @@ Public Class SettingsTests
         Assert.Equal("-1", clsINIWrapper.GetString(file, "preAmp", "preAmpOffsetMinimum", String.Empty))
         Assert.Equal("2.5", clsINIWrapper.GetString(file, "preAmp", "preAmpOffsetMaximum", String.Empty))
         Assert.Equal("new", clsINIWrapper.GetString(file, "added", "key", String.Empty))
+        IO.File.SetAttributes(file, FileAttributes.ReadOnly)
+        Assert.Throws(Of Exception)(Sub() clsINIWrapper.WriteString(file, "preAmp", "preAmpOffsetMinimum", "-2"))
+        IO.File.SetAttributes(file, FileAttributes.Normal)
+        Assert.Equal("-1", clsINIWrapper.GetString(file, "preAmp", "preAmpOffsetMinimum", String.Empty))
 
         Dim items As New StringCollection
         items.AddRange({"a=1", "b=2"})
