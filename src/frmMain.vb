@@ -797,7 +797,6 @@ Public Class frmMain
                     ' Without a prior mode 0 call, SelectedItem is Nothing and the call throws
                     ' into the Catch. Text already 42 characters or longer gets no dots.
                     Dim strValue As String = lstStatus.SelectedItem.ToString()
-                    Dim strLength As Integer = lstStatus.SelectedItem.ToString.Length
                     Dim intAmount As Integer = 42
                     lstStatus.Items(lstStatus.Items.Count - 1) = strValue.PadRight(intAmount, "."c) & strText
             End Select
